@@ -17,9 +17,9 @@ Public Class ClassesOnTheStandInTests
 
     <Fact>
     Public Sub GetMsgGivesTheTextInTheSessionLanguage()
-        StandIn.Start("ar-Sa")
+        StandIn.Start()
         Assert.Equal("نقل البيانات", New ClsClasses().GetMsg("HeaderRepN"))
-        StandIn.Start("en-Us")
+        Language(SqlConstring, "en-Us")
         Assert.Equal("Data transfer", New ClsClasses().GetMsg("HeaderRepN"))
     End Sub
 
@@ -33,7 +33,7 @@ End Class
 Public Class PermissionsTreeTests
     <Fact>
     Public Sub BuildTheTreeShowsEachLevelInTheSessionLanguage()
-        StandIn.Start("ar-Sa")
+        StandIn.Start()
         Sql("insert into PermissionsListHR (PermissionsCode, PerName, Eng, PerParent) values (@P0, @P1, @P2, @P3)", 55, "الحضور الآلي", "Automatic attendance", 4)
         Assert.Equal(1, New ClsPermissions().AllPermissionsList("PerParent=4").Tables(0).Rows.Count)
         Dim Tree As New TreeView
@@ -42,7 +42,7 @@ Public Class PermissionsTreeTests
         Assert.Equal("قائمة الصلاحيات", Root.Text)
         Assert.Equal(10, Root.Nodes.Count)
         Assert.Equal("الحضور الآلي", Root.Nodes("Node4").Nodes("Node55").Text)
-        StandIn.Start("en-Us")
+        Language(SqlConstring, "en-Us")
         Tree = New TreeView
         Call New ClsPermissions().BuildTheTree(Tree)
         Assert.Equal("Permissions List", Tree.Nodes("Node0").Text)

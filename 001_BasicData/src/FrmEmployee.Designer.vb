@@ -30,36 +30,42 @@ Partial Class FrmEmployee
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(300, 20)
+        Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(120, 22)
         Me.Label1.Text = "رقم الموظف"
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(300, 55)
+        Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(120, 22)
         Me.Label2.Text = "الاسم بالعربي"
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(300, 90)
+        Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(120, 22)
         Me.Label3.Text = "الاسم بالانجليزي"
         '
         'TxtEmployeeCode
         '
         Me.TxtEmployeeCode.Location = New System.Drawing.Point(20, 20)
+        Me.TxtEmployeeCode.Name = "TxtEmployeeCode"
         Me.TxtEmployeeCode.ReadOnly = True
         Me.TxtEmployeeCode.Size = New System.Drawing.Size(270, 22)
         '
         'TxtEmployeeNameA
         '
         Me.TxtEmployeeNameA.Location = New System.Drawing.Point(20, 55)
+        Me.TxtEmployeeNameA.Name = "TxtEmployeeNameA"
         Me.TxtEmployeeNameA.ReadOnly = True
         Me.TxtEmployeeNameA.Size = New System.Drawing.Size(270, 22)
         '
         'TxtEmployeeNameE
         '
         Me.TxtEmployeeNameE.Location = New System.Drawing.Point(20, 90)
+        Me.TxtEmployeeNameE.Name = "TxtEmployeeNameE"
         Me.TxtEmployeeNameE.ReadOnly = True
         Me.TxtEmployeeNameE.Size = New System.Drawing.Size(270, 22)
         '

@@ -12,4 +12,4 @@ mkdir -p data/devices
 mono stubs/SqlServer/bin/Debug/net48/SqlServer.exe "$PORT" data/hr.db "$@" &
 trap "kill $!" EXIT
 until (echo > /dev/tcp/127.0.0.1/$PORT) 2>/dev/null; do sleep 0.2; done
-ZKEM_DEVICES=$PWD/data/devices MONO_IOMAP=all mono Start/bin/Debug/net48/Start.exe
+ZKEM_DEVICES=$PWD/data/devices mono Start/bin/Debug/net48/Start.exe

@@ -47,6 +47,18 @@ Public Class SearchEmployeesTests
         Assert.Single(Main.MdiChildren.OfType(Of FrmEmployee))
         Main.Close()
     End Sub
+
+    <Fact>
+    Public Sub FlipflopMirrorsTheChildrenOfEachGroupBox()
+        StandIn.Start()
+        Dim Frm As New FrmSearchEmployees
+        Dim Box As New GroupBox With {.Width = 300}
+        Dim Child As New Button With {.Left = 20, .Width = 80}
+        Box.Controls.Add(Child)
+        Frm.Controls.Add(Box)
+        Frm.flipflop()
+        Assert.Equal(200, Child.Left)
+    End Sub
 End Class
 
 Public Class AttendanceNotesTests
@@ -123,5 +135,19 @@ Public Class AttendanceNotesTests
         Assert.Equal("127.0.0.5", Find(Of TextBox)(Frm, "TxtIPAddress").Text)
         Assert.Equal("2", Find(Of ComboBox)(Frm, "CmbDeveic").Text)
         Frm.Close()
+    End Sub
+End Class
+
+Public Class StartTests
+    <Fact>
+    Public Sub TheMenuOpensOnlyTheScreensThatTheRightsGrant()
+        StandIn.Start()
+        Dim Main As New Start.FrmMain(New String("0"c, 39) & "1" & New String("0"c, 20))
+        Main.Show()
+        Dim Items As ToolStripItemCollection = Main.MainMenuStrip.Items
+        Assert.Equal({True, False, False}, Items.Cast(Of ToolStripItem).Select(Function(Item) Item.Enabled))
+        Items(0).PerformClick()
+        Assert.IsType(Of FrmSearchEmployees)(Main.MdiChildren.Single())
+        Main.Close()
     End Sub
 End Class

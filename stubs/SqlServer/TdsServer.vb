@@ -78,8 +78,6 @@ Public Class TdsServer
                             Send(Stream, Execute(Encoding.Unicode.GetString(Msg, Skip, Msg.Length - Skip), New Dictionary(Of String, Object), False))
                         Case 3 ' RPC
                             Send(Stream, Rpc(Msg))
-                        Case 6 ' Attention: the reply is already sent
-                            Send(Stream, Build(Sub(W) Done(W, &HFD, &H20, 0)))
                     End Select
                 End While
             End Using
@@ -186,11 +184,7 @@ Public Class TdsServer
     Private Function Rpc(ByVal Msg As Byte()) As Byte()
         Dim R As New BinaryReader(New MemoryStream(Msg))
         R.ReadBytes(R.ReadInt32() - 4)
-        Dim NameLength As Integer = R.ReadUInt16()
-        If NameLength <> &HFFFF Then
-            Return Execute("exec " & Encoding.Unicode.GetString(R.ReadBytes(NameLength * 2)), New Dictionary(Of String, Object), True)
-        End If
-        R.ReadUInt32() ' the procedure's id (10: sp_executesql) and the option flags
+        R.ReadBytes(6) ' &HFFFF, the procedure's id (10: sp_executesql) and the option flags
         Dim Sql As String = Nothing, Index As Integer = 0
         Dim Values As New Dictionary(Of String, Object)
         While R.BaseStream.Position < R.BaseStream.Length
@@ -301,7 +295,7 @@ Public Class TdsServer
         Select Case Type.GetTypeCode(Value.GetType())
             Case TypeCode.DBNull : Return Kind.None
             Case TypeCode.Boolean, TypeCode.Byte, TypeCode.Int16, TypeCode.Int32 : Return Kind.Int
-            Case TypeCode.Int64 : Return If(CLng(Value) = CInt(Math.Max(Math.Min(CLng(Value), Integer.MaxValue), Integer.MinValue)), Kind.Int, Kind.BigInt)
+            Case TypeCode.Int64 : Return If(CLng(Value) >= Integer.MinValue AndAlso CLng(Value) <= Integer.MaxValue, Kind.Int, Kind.BigInt)
             Case TypeCode.Single, TypeCode.Double, TypeCode.Decimal : Return Kind.Float
         End Select
         Return If(TypeOf Value Is Byte(), Kind.Binary, Kind.Text)

@@ -1,6 +1,5 @@
 ' The host program's part: hands the session values of App.config to ClsBasicData and opens the
 ' screens from the menu of an MDI main window, each as far as the user's rights allow.
-Imports System.Configuration
 
 Module Program
     Sub Main()

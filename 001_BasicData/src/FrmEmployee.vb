@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 Public Class FrmEmployee
     Private Sub FrmEmployee_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Shows the employee whose code FrmSearchEmployees left in EmployeeCodeR.

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 Public Class FrmFingerprintDevices
     ' The chosen device, read by FrmAttendanceNotes after ShowDialog.
     Public AddressIP As String = ""

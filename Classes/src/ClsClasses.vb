@@ -1,5 +1,3 @@
-Imports System.Globalization
-
 Public Class ClsClasses
 
     Public Function GetApplicationName() As String

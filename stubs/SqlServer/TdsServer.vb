@@ -3,12 +3,6 @@
 ' here: PRELOGIN (no encryption), LOGIN7 (any user and password), SQL batches, and RPC calls to
 ' sp_executesql with nvarchar and int parameters. Only the T-SQL forms that the project's SQL uses
 ' and SQLite reads otherwise are rewritten: N'...' literals, + between strings, convert(type, expr).
-Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text
-Imports System.Text.RegularExpressions
-Imports Mono.Data.Sqlite
 
 Public Class TdsServer
     ' Latin1_General_CI_AS, sent with every nvarchar column and in the login reply.

@@ -64,9 +64,10 @@ End Class
 Public Class AttendanceNotesTests
     Private Shared ReadOnly Devices As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString)).FullName
 
-    Private Function Open() As FrmAttendanceNotes
+    Private Function Open(Optional ByVal TypeCalendarNo As Integer = 0) As FrmAttendanceNotes
         StandIn.Start()
         AddEmployee("10", "أحمد علي", "Ahmed Ali", 1, 0)
+        Sql("update SettingSystemHR set TypeCalendarNo=@P0", TypeCalendarNo)
         Environment.SetEnvironmentVariable("ZKEM_DEVICES", Devices)
         Dim Frm As New FrmAttendanceNotes
         Frm.Show()
@@ -84,7 +85,7 @@ Public Class AttendanceNotesTests
     Public Sub ReadFileSqlShowsAndStoresTheRowsInTheRange()
         Dim Frm As FrmAttendanceNotes = Open()
         Dim File As String = IO.Path.Combine(Devices, "log.txt")
-        IO.File.WriteAllLines(File, {"10 2026/12/05 08:00:00 1", "77 2026/12/06 09:30:00 2", "10 2026/11/30 08:00:00 1"})
+        IO.File.WriteAllLines(File, {"10 2026/12/05 08:00:00 1", "77  2026/12/06 09:30:00 2", "10 2026/11/30 08:00:00 1", ""})
         Find(Of Label)(Frm, "TxtPath").Text = File
         Assert.Equal({"نقل البيانات"}, Dialogs(Sub() Frm.ReadFileSql()))
         Assert.Equal("10,أحمد علي,2026/12/05,08:00:00,تحضير ناجح,1;77,موظف غير معرف في النظام,2026/12/06,09:30:00,تحضير ناجح,2", Rows(Frm))
@@ -100,10 +101,35 @@ Public Class AttendanceNotesTests
         Assert.Empty(Dialogs(Sub() Find(Of Button)(Frm, "BtnReadItem").PerformClick()))
         Assert.Equal("10,أحمد علي,2026/12/05,08:00:00,حضور,1;10,أحمد علي,2026/12/05,16:30:00,إنصراف,1", Rows(Frm))
         Assert.Equal(2, CInt(Sql("select count(*) from ViewAutoAttendance where EmployeeNameA=@P0", "أحمد علي")))
+        Dim File As String = IO.Path.Combine(Devices, "log2.txt")
+        IO.File.WriteAllLines(File, {"10 2026/12/07 08:00:00 1"})
+        Find(Of Label)(Frm, "TxtPath").Text = File
+        Assert.Equal({"نقل البيانات"}, Dialogs(Sub() Frm.ReadFileSql()))
+        Assert.Equal("10,أحمد علي,2026/12/07,08:00:00,تحضير ناجح,1", Rows(Frm))
         Frm.Close()
         Frm = New FrmAttendanceNotes
         Frm.Show()
         Assert.Equal("127.0.0.1", Find(Of TextBox)(Frm, "TxtIPAddress").Text)
+        Frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TheHijriSettingFiltersAndStoresTheDeviceLogInHijriDates()
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim Frm As FrmAttendanceNotes = Open(1)
+        ' Under Mono a picker's text follows the thread's culture, which the read sets to ar-EG:
+        ' these give the Hijri range that the pickers of a Hijri desktop show.
+        Find(Of DateTimePicker)(Frm, "DtOrderFrom").CustomFormat = "'1448/06/01'"
+        Find(Of DateTimePicker)(Frm, "DtOrderTo").CustomFormat = "'1448/06/30'"
+        IO.File.WriteAllLines(IO.Path.Combine(Devices, "127.0.0.4.txt"), {"10 2026/12/05 08:00:00 0"})
+        Find(Of TextBox)(Frm, "TxtIPAddress").Text = "127.0.0.4"
+        Try
+            Find(Of Button)(Frm, "BtnReadItem").PerformClick()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+        Assert.Equal("10,أحمد علي,1448/06/25,08:00:00,حضور,1", Rows(Frm))
+        Assert.Equal("1448/06/25", Sql("select DateInsert from AutoAttendance"))
         Frm.Close()
     End Sub
 

@@ -11,25 +11,25 @@ Module BrowseForFolderCode
         ''' SHBrowseForFolder by reference.
         ''' </summary>
         Public hWndOwner As IntPtr
-        Public pidlRoot As Integer
+        Public pidlRoot As IntPtr
         Public sDisplayName As String
         Public sTitle As String
         Public ulFlags As Integer
-        Public lpfn As Integer
-        Public lParam As Integer
+        Public lpfn As IntPtr
+        Public lParam As IntPtr
         Public iImage As Integer
     End Structure
 
     Private Declare Function SHGetPathFromIDList Lib "shell32.dll" _
     Alias "SHGetPathFromIDListA" _
-    (ByVal nPidl As Integer, _
+    (ByVal nPidl As IntPtr, _
      ByVal pszPath As String) As Integer
 
     Private Declare Function SHBrowseForFolder Lib "shell32.dll" _
     Alias "SHBrowseForFolderA" _
-    (ByRef lpBrowseInfo As BrowseInfo) As Integer
+    (ByRef lpBrowseInfo As BrowseInfo) As IntPtr
 
-    Private Declare Sub CoTaskMemFree Lib "ole32.dll" (ByVal PV_Renamed As Integer)
+    Private Declare Sub CoTaskMemFree Lib "ole32.dll" (ByVal PV_Renamed As IntPtr)
 
     Private Const BIF_RETURNONLYFSDIRS As Short = 1
     Private Const BIF_DONTGOBELOWDOMAIN As Short = 2
@@ -38,7 +38,7 @@ Module BrowseForFolderCode
     Private Const BIF_BROWSEFORCOMPUTER As Short = &H1000
     Private Const BIF_BROWSEFORPRINTER As Short = &H2000
 
-    Private Const MAX_PATH As Short = 256
+    Private Const MAX_PATH As Short = 260
 
     '--- declarations end
 
@@ -52,12 +52,12 @@ Module BrowseForFolderCode
     Public Function BrowseForFolder(ByRef dialog_title As String, ByRef frm As System.Windows.Forms.Form) As String
 
         Dim bi As BrowseInfo
-        Dim ItemID As Integer
+        Dim ItemID As IntPtr
         Dim path As String
         Try
             'Set the browse dialog properties
             bi.hWndOwner = frm.Handle
-            bi.pidlRoot = 0 'Desktop Initially
+            bi.pidlRoot = IntPtr.Zero 'Desktop Initially
             ' The shell writes the chosen item's display name into this buffer, so it must be
             ' preallocated.
             bi.sDisplayName = Space(260) 'Initialize result buffer
@@ -67,8 +67,8 @@ Module BrowseForFolderCode
             bi.ulFlags = BIF_RETURNONLYFSDIRS
 
             ' No callback is used, so lParam is never read.
-            bi.lpfn = 0
-            bi.lParam = 0
+            bi.lpfn = IntPtr.Zero
+            bi.lParam = IntPtr.Zero
             bi.iImage = 0
 
             'Display the browse dialog

@@ -56,6 +56,7 @@ Public Class FrmAttendanceNotes
             Ad.Fill(Tb1)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -129,6 +130,7 @@ Public Class FrmAttendanceNotes
             Dim i = 0
             Dim Strdate As String = ""
             Dim Strtime As String = ""
+            Dim Failed As String = ""
             Me.Cursor = Cursors.WaitCursor
             ' The terminal stays disabled while its log is read and is re-enabled after both the
             ' success and the failure branch.
@@ -145,9 +147,8 @@ Public Class FrmAttendanceNotes
                         If Cl = "1" Then
                             Strdate = Clsmain.GetDate(sDate, "H")
                         Else
-                            Strdate = sDate
+                            Strdate = sDate.ToString("yyyy/MM/dd")
                         End If
-                        Strdate = sDate.ToString("yyyy/MM/dd")
                         Strtime = sDate.ToString("HH:mm:ss")
                         ' Dates are compared as strings, so the range test works only when both
                         ' sides use the same zero-padded yyyy/MM/dd layout; "2024/03/05" sorts
@@ -175,13 +176,16 @@ Public Class FrmAttendanceNotes
 
                         DataGridView1.DataSource = Tb
                         ' Each record is saved as soon as it is read, so records before a failing
-                        ' one stay stored; the Catch below skips only that record.
+                        ' one stay stored; the Catch below skips only that record, and the last
+                        ' failure is shown once the log has been read.
                         Clsmain.SAVERECORD(sdwEnrollNumber, Strdate, Strtime, CmbDeveic.Text.ToString)
 
                     Catch ex As Exception
+                        Failed = ex.Message
                         Continue While
                     End Try
                 End While
+                If Failed <> "" Then MsgBox(Failed, MsgBoxStyle.Exclamation, "Error")
 
 
             Else
@@ -214,12 +218,12 @@ Public Class FrmAttendanceNotes
         End If
 
         Dim RetVal
+        Dim objReader As System.IO.StreamReader = Nothing
         Try
 
             Dim sDate As New Date
             Dim Strdate As String = ""
             Dim S() As String
-            Dim objReader As System.IO.StreamReader
             Dim Ln As String
             Dim Count As Integer
             objReader = System.IO.File.OpenText(Me.TxtPath.Text)
@@ -228,7 +232,8 @@ Public Class FrmAttendanceNotes
             With DataGridView1
                 ' The grid starts with one blank row. Each accepted line fills the last row and
                 ' then adds another, and the trailing blank row is removed after the loop, e.g. 3
-                ' records give RowCount 4 and then 3.
+                ' records give RowCount 4 and then 3, and none gives 1 and then 0.
+                .DataSource = Nothing
                 .RowCount = 1
                 Do
                     Ln = objReader.ReadLine
@@ -238,11 +243,11 @@ Public Class FrmAttendanceNotes
                     End If
 
                     Ln = Ln.Trim
-                    ' Split() with no arguments splits on whitespace, and repeated spaces give
-                    ' empty entries. Each line must have the code, date, time and device as S(0)
-                    ' to S(3); a shorter line throws, and the outer Catch then ends the whole
-                    ' import.
-                    S = Ln.Split()
+                    ' Splits on whitespace, however much of it, and skips blank lines. Each line
+                    ' must have the code, date, time and device as S(0) to S(3); a shorter line
+                    ' throws, and the outer Catch then ends the import with its message.
+                    S = Ln.Split(New Char() {}, StringSplitOptions.RemoveEmptyEntries)
+                    If S.Length = 0 Then Continue Do
                     sDate = CDate(S(1))
                     If Cl = "1" Then
                         sDate = CDate(Clsmain.GetDate(CDate(S(1)), "H"))
@@ -274,7 +279,7 @@ Public Class FrmAttendanceNotes
                     Clsmain.SAVERECORD(S(0), Strdate, S(2), "1")
 
                 Loop Until Ln Is Nothing
-                If .RowCount > 1 Then .RowCount = .RowCount - 1
+                If .RowCount > 0 Then .RowCount = .RowCount - 1
 
             End With
 
@@ -289,7 +294,9 @@ Public Class FrmAttendanceNotes
             FileClose(1)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
+        Finally
+            If objReader IsNot Nothing Then objReader.Close()
         End Try
         If Cl = "0" Then
         Else

@@ -21,8 +21,8 @@ Public Class FrmSearchEmployees
         End If
     End Function
     Sub ShowEmployees()
+        Dim myclsmain As New SqlConnection
         Try
-            Dim myclsmain As New SqlConnection
             myclsmain.ConnectionString = SqlConstring
             myclsmain.Open()
             Dim sqlcmd As New SqlCommand
@@ -61,6 +61,8 @@ Public Class FrmSearchEmployees
             sqldadapter.Dispose()
             myclsmain.Close()
         Catch ex As Exception
+        Finally
+            myclsmain.Close()
         End Try
     End Sub
     Public Sub flipflop()

@@ -54,11 +54,11 @@ Public Class ClsPermissions
         EditBranchData = 134
         DeleteBranchData = 133
         PrintBranchData = 135
-        FrmSponsorsData = 333
-        NewSponsorsData = 334
-        EditSponsorsData = 336
-        DeleteSponsorsData = 335
-        PrintSponsorsData = 337
+        FrmSponsorsData = 361
+        NewSponsorsData = 362
+        EditSponsorsData = 364
+        DeleteSponsorsData = 363
+        PrintSponsorsData = 365
         FrmDepartment = 26
         NewDepartment = 136
         DeleteDepartment = 137
@@ -75,7 +75,7 @@ Public Class ClsPermissions
         FrmJobsNo = 29
         NewJobsNo = 145
         DeleteJobsNo = 146
-        EditJobsNo = 327
+        EditJobsNo = 174
         FrmTypeContract = 30
         NewTypeContract = 147
         DeleteTypeContract = 148
@@ -137,10 +137,10 @@ Public Class ClsPermissions
         PrintSkillsData = 183
 
         FrmLanagData = 44
-        NewLanagData = 180
-        DeleteLanagData = 181
-        EditLanagData = 182
-        PrintLanagData = 183
+        NewLanagData = 192
+        DeleteLanagData = 193
+        EditLanagData = 194
+        PrintLanagData = 195
         FrmExpriData = 45
         NewExpriData = 184
         DeleteExpriData = 185

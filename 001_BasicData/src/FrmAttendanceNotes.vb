@@ -290,7 +290,6 @@ Public Class FrmAttendanceNotes
                 ' Read stays disabled after a file import until the path text changes again.
                 BtnReadItem.Enabled = False
             End If
-            objReader.Close()
             FileClose(1)
 
         Catch ex As Exception

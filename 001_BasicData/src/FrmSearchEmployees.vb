@@ -59,7 +59,6 @@ Public Class FrmSearchEmployees
             DataGridView1.DataSource = (sqldSt.Tables("Emp"))
             sqlcmd.Dispose()
             sqldadapter.Dispose()
-            myclsmain.Close()
         Catch ex As Exception
         Finally
             myclsmain.Close()

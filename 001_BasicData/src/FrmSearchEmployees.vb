@@ -21,12 +21,12 @@ Public Class FrmSearchEmployees
         End If
     End Function
     Sub ShowEmployees()
-        Dim myclsmain As New SqlConnection
+        Dim Con As New SqlConnection
         Try
-            myclsmain.ConnectionString = SqlConstring
-            myclsmain.Open()
+            Con.ConnectionString = SqlConstring
+            Con.Open()
             Dim sqlcmd As New SqlCommand
-            sqlcmd.Connection = myclsmain
+            sqlcmd.Connection = Con
             Dim Condition As String = ""
             ' These indexes must follow the order of the CmbSearch items set in the designer.
             If CmbSearch.SelectedIndex = 0 Then
@@ -56,23 +56,21 @@ Public Class FrmSearchEmployees
             Dim sqldadapter As New SqlDataAdapter(sqlcmd)
             Dim sqldSt As New DataSet
             sqldadapter.Fill(sqldSt, "Emp")
-            DataGridView1.DataSource = (sqldSt.Tables("Emp"))
+            DataGridView1.DataSource = sqldSt.Tables("Emp")
             sqlcmd.Dispose()
             sqldadapter.Dispose()
         Catch ex As Exception
         Finally
-            myclsmain.Close()
+            Con.Close()
         End Try
     End Sub
     Public Sub flipflop()
         For Each ctrl As Control In Me.Controls
             If TypeOf ctrl Is GroupBox Then
                 For Each ch As Control In ctrl.Controls
-                    With ch
-                        ' Mirrors each GroupBox child horizontally: in a 300-wide box, a child at
-                        ' left 20 and width 80 moves to 200.
-                        .Location = New System.Drawing.Point(Val(ctrl.Width - (ch.Left + ch.Width)), ch.Top)
-                    End With
+                    ' Mirrors each GroupBox child horizontally: in a 300-wide box, a child at
+                    ' left 20 and width 80 moves to 200.
+                    ch.Location = New System.Drawing.Point(ctrl.Width - (ch.Left + ch.Width), ch.Top)
                 Next
             End If
         Next
@@ -85,11 +83,11 @@ Public Class FrmSearchEmployees
             If EmpS = "" Then
                 ' The MDI parent is copied before Close so the record opens in the same parent
                 ' window.
-                Dim Frmloper = New FrmEmployee With {
+                Dim Frm = New FrmEmployee With {
                     .MdiParent = Me.MdiParent
                     }
                 Me.Close()
-                Frmloper.Show()
+                Frm.Show()
             Else
                 Me.Close()
             End If
@@ -117,11 +115,6 @@ Public Class FrmSearchEmployees
     End Sub
 
     Private Sub DataGridView1_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
-        Try
-
-
-        Catch exp As Exception
-            exp.ToString()
-        End Try
+        ' Handling the event keeps the grid from showing its own error dialog.
     End Sub
 End Class

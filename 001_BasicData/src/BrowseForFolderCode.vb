@@ -29,7 +29,7 @@ Module BrowseForFolderCode
     Alias "SHBrowseForFolderA" _
     (ByRef lpBrowseInfo As BrowseInfo) As IntPtr
 
-    Private Declare Sub CoTaskMemFree Lib "ole32.dll" (ByVal PV_Renamed As IntPtr)
+    Private Declare Sub CoTaskMemFree Lib "ole32.dll" (ByVal pv As IntPtr)
 
     Private Const BIF_RETURNONLYFSDIRS As Short = 1
     Private Const BIF_DONTGOBELOWDOMAIN As Short = 2
@@ -60,7 +60,7 @@ Module BrowseForFolderCode
             bi.pidlRoot = IntPtr.Zero 'Desktop Initially
             ' The shell writes the chosen item's display name into this buffer, so it must be
             ' preallocated.
-            bi.sDisplayName = Space(260) 'Initialize result buffer
+            bi.sDisplayName = Space(MAX_PATH) 'Initialize result buffer
             bi.sTitle = dialog_title
             ' Only file-system folders can be confirmed, so virtual items such as Control Panel
             ' are rejected.

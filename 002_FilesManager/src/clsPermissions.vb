@@ -365,11 +365,6 @@ Public Class ClsPermissions
     ''' string leaves "where order by", which SQL Server rejects.
     ''' </summary>
     Public Function AllPermissionsList(ByVal where_clause As String) As DataSet
-        If where_clause.Length > 0 Then
-
-
-            where_clause = where_clause & ""
-        End If
         ' Ordering by PerParent and then PermissionsCode makes sibling nodes appear in code order.
         Dim strsql As String = "select * from PermissionsListHR where   " & where_clause & " order by PerParent,PermissionsCode"
 
@@ -406,12 +401,12 @@ Public Class ClsPermissions
 
     Sub BuildNodes(ByVal ParentNode As TreeNode)
 
-        Dim NodesRecodrds As New DataSet
+        Dim NodesRecords As DataSet
         ' Node names are "Node" followed by the code, so dropping the first four characters gives
         ' the code back. For example, "Node113" gives 113. The root "Node0" loads the rows with
         ' PerParent=0.
-        NodesRecodrds = AllPermissionsList("PerParent=" & CInt(Mid(ParentNode.Name, 5)))
-        For Each Row As DataRow In NodesRecodrds.Tables(0).Rows
+        NodesRecords = AllPermissionsList("PerParent=" & CInt(Mid(ParentNode.Name, 5)))
+        For Each Row As DataRow In NodesRecords.Tables(0).Rows
 
             Dim NewNode As New TreeNode
             ' BuildNodes reads this name back to find the node's children, so the "Node" prefix
@@ -433,7 +428,6 @@ Public Class ClsPermissions
             ' recurse without end.
             BuildNodes(NewNode)
         Next
-        NodesRecodrds = Nothing
     End Sub
 
 
@@ -447,18 +441,14 @@ Public Class ClsPermissions
         Dim Result As Boolean
         Try
             Result = False
-            Try
-                Dim Pos As Integer = 0
-                ' When Per is past the end of the string, Mid returns "" and CInt throws, so the
-                ' result stays False. When Per is zero or negative, Mid itself throws, with the
-                ' same result. A non-digit character also throws and gives False.
-                Pos = CInt(Mid(PerStr, Per, 1))
-                If Pos = 1 Then
-                    Result = True
-                End If
-            Catch ex As Exception
-
-            End Try
+            Dim Pos As Integer = 0
+            ' When Per is past the end of the string, Mid returns "" and CInt throws, so the
+            ' result stays False. When Per is zero or negative, Mid itself throws, with the
+            ' same result. A non-digit character also throws and gives False.
+            Pos = CInt(Mid(PerStr, Per, 1))
+            If Pos = 1 Then
+                Result = True
+            End If
         Catch ex As Exception
 
         End Try

@@ -139,10 +139,7 @@ Public Class FrmAttendanceNotes
                     ' Dates are compared as strings, so the range test works only when both
                     ' sides use the same zero-padded yyyy/MM/dd layout; "2024/03/05" sorts
                     ' before "2024/03/15", but "2024/3/5" would not.
-                    If Strdate >= DtOrderFrom.Text And Strdate <= DtOrderTo.Text Then
-                    Else
-                        Continue While
-                    End If
+                    If Not (Strdate >= DtOrderFrom.Text And Strdate <= DtOrderTo.Text) Then Continue While
                     Dim Drw As DataRow
                     Drw = Tb.NewRow
                     Drw("EmployeeCode") = sdwEnrollNumber
@@ -237,10 +234,7 @@ Public Class FrmAttendanceNotes
                     Strdate = Format(sDate, "yyyy/MM/dd")
                     ' Same string range test as the device path; the picker text must match the
                     ' yyyy/MM/dd layout for the ordering to hold.
-                    If Strdate >= DtOrderFrom.Text And Strdate <= DtOrderTo.Text Then
-                    Else
-                        Continue Do
-                    End If
+                    If Not (Strdate >= DtOrderFrom.Text And Strdate <= DtOrderTo.Text) Then Continue Do
 
                     .Item("EmployeeCode", .RowCount - 1).Value = S(0)
                     If Tb1.Compute("Min(EmployeeNameA)", "EmployeeCode='" & S(0) & "'").ToString = "" Then
